@@ -259,7 +259,7 @@ Public Class SQLite_db
         command = m_dbConnection.CreateCommand
         command.CommandText = "CREATE TABLE users (uid INTEGER PRIMARY KEY AUTOINCREMENT, name TEXT, oauth_Token TEXT, oauth_TokenSecret TEXT);"
         command.ExecuteNonQuery()
-        command.CommandText = "CREATE TABLE rss (id INTEGER PRIMARY KEY AUTOINCREMENT, feed_URL TEXT, uid INTEGER FOREIGN KEY, last TEXT);"
+        command.CommandText = "CREATE TABLE rss (id INTEGER PRIMARY KEY AUTOINCREMENT, feed_URL TEXT, uid INTEGER REFERENCES users(uid), last TEXT);"
         command.ExecuteNonQuery()
         command.CommandText = "CREATE TABLE screennames (uid TEXT PRIMARY KEY , screen_name TEXT);"
         command.ExecuteNonQuery()
@@ -279,4 +279,14 @@ Public Class user_class
     Public username As String
     Public OAuth_Token As String
     Public OAuth_TokenSecret As String
+End Class
+
+''' <summary>
+''' UID holds rss.id and owner the users.uid of the feed's account; only list_rss fills them.
+''' </summary>
+Public Class RSS_Item
+    Public UID As Integer
+    Public owner As Integer
+    Public URL As String
+    Public Last_msg As String
 End Class
