@@ -123,8 +123,8 @@ Public Class Tweet_Panel
                 td.this_tweet.tweet_from = tweet.User
                 td.this_tweet.OAuthToken = OAuthToken
                 td.this_tweet.OAuthTokenSecret = OAuthTokenSecret
-                td.GeoLong = tweet.GeoLong  'data unused here
-                td.GeoLat = tweet.GeoLat    'data unused here
+                td.this_tweet.GeoLong = tweet.GeoLong
+                td.this_tweet.GeoLat = tweet.GeoLat
 
                 tweet_ctr.Add(td)
             Next
@@ -170,8 +170,8 @@ Public Class Tweet_Panel
                 td.this_tweet.tweet_from = tweet.User
                 td.this_tweet.OAuthToken = OAuthToken
                 td.this_tweet.OAuthTokenSecret = OAuthTokenSecret
-                td.GeoLong = tweet.GeoLong  'data unused here
-                td.GeoLat = tweet.GeoLat    'data unused here
+                td.this_tweet.GeoLong = tweet.GeoLong
+                td.this_tweet.GeoLat = tweet.GeoLat
 
                 tweet_ctr.Add(td)
             Next
@@ -215,8 +215,8 @@ Public Class Tweet_Panel
                 td.this_tweet.tweet_from = tweet.User
                 td.this_tweet.OAuthToken = OAuthToken
                 td.this_tweet.OAuthTokenSecret = OAuthTokenSecret
-                td.GeoLong = tweet.GeoLong  'data unused here
-                td.GeoLat = tweet.GeoLat    'data unused here
+                td.this_tweet.GeoLong = tweet.GeoLong
+                td.this_tweet.GeoLat = tweet.GeoLat
 
                 tweet_ctr.Add(td)
             Next
@@ -309,8 +309,8 @@ Public Class Tweet_Panel
                 td.this_tweet.tweet_from = tweet.User
                 td.this_tweet.OAuthToken = OAuthToken
                 td.this_tweet.OAuthTokenSecret = OAuthTokenSecret
-                td.GeoLong = tweet.GeoLong  'data unused here
-                td.GeoLat = tweet.GeoLat    'data unused here
+                td.this_tweet.GeoLong = tweet.GeoLong
+                td.this_tweet.GeoLat = tweet.GeoLat
 
                 tweet_ctr.Add(td)
             Next
