@@ -134,7 +134,7 @@ Public Class Tweet_Panel
             size_matters()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
-            our_message.MdiParent = Me.Parent.Parent
+            our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
             Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
@@ -179,7 +179,7 @@ Public Class Tweet_Panel
             size_matters()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
-            our_message.MdiParent = Me.Parent.Parent
+            our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
             Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
@@ -224,7 +224,7 @@ Public Class Tweet_Panel
             size_matters()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
-            our_message.MdiParent = Me.Parent.Parent
+            our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
             Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
@@ -272,7 +272,7 @@ Public Class Tweet_Panel
             size_matters()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
-            our_message.MdiParent = Me.Parent.Parent
+            our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
             Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
@@ -318,7 +318,7 @@ Public Class Tweet_Panel
             size_matters()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
-            our_message.MdiParent = Me.Parent.Parent
+            our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
             Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
@@ -367,7 +367,7 @@ Public Class Tweet_Panel
             size_matters()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
-            our_message.MdiParent = Me.Parent.Parent
+            our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
             Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
