@@ -3,21 +3,19 @@ Imports Twitterbrite
 Public Class PanelTests
     Inherits WorkDir
 
+    ' The main window's buttons: 3 home, 4 mentions, 5 replies, 6 direct messages, 7 public,
+    ' 8 search for TextBox4's text.
     <Theory>
-    <InlineData(Tweet_Panel.PT_TWITTER_STATUS, "@bob @alice @bob", "@alice the map is at http://example.com/map #maps")>
-    <InlineData(Tweet_Panel.PT_TWITTER_Mentions, "@carol @bob", "@bob lovely bread, say hi to @alice")>
-    <InlineData(Tweet_Panel.PT_TWITTER_REPLY, "@bob", "@alice the map is at http://example.com/map #maps")>
-    <InlineData(Tweet_Panel.PT_TWITTER_DM, "@carol @bob", "Sent you the photos.")>
-    <InlineData(Tweet_Panel.PT_TWITTER_PUBLIC, "@carol @bob @alice @bob @carol", "@bob lovely bread, say hi to @alice")>
-    <InlineData(Tweet_Panel.PT_TWITTER_SEARCH, "@carol @bob", "@bob lovely bread, say hi to @alice")>
-    Public Sub Each_kind_stacks_its_tiles_newest_first(ByVal kind As Integer, ByVal names As String, ByVal first_text As String)
-        Dim panel As Tweet_Panel
-        If kind = Tweet_Panel.PT_TWITTER_SEARCH Then
-            panel = New Tweet_Panel(sample_user("alice"), "BREAD", kind)
-        Else
-            panel = New Tweet_Panel(sample_user("alice"), kind)
-        End If
-        Dim tiles As List(Of tweet) = tiles_of(panel, New Form With {.IsMdiContainer = True})
+    <InlineData("Button3", "@bob @alice @bob", "@alice the map is at http://example.com/map #maps")>
+    <InlineData("Button4", "@carol @bob", "@bob lovely bread, say hi to @alice")>
+    <InlineData("Button5", "@bob", "@alice the map is at http://example.com/map #maps")>
+    <InlineData("Button6", "@carol @bob", "Sent you the photos.")>
+    <InlineData("Button7", "@carol @bob @alice @bob @carol", "@bob lovely bread, say hi to @alice")>
+    <InlineData("Button8", "@carol @bob", "@bob lovely bread, say hi to @alice")>
+    Public Sub Each_kind_stacks_its_tiles_newest_first(ByVal button As String, ByVal names As String, ByVal first_text As String)
+        Dim main As mainfrm = main_window("alice")
+        main.TextBox4.Text = "BREAD"
+        Dim tiles As List(Of tweet) = view(main, main.Panel1.Controls(button))
         Assert.Equal(names, String.Join(" ", tiles.Select(Function(t) t.Label1.Text)))
         Assert.Equal(first_text, tiles(0).Label3.Text)
         Assert.Equal((tiles.Count - 1) * (tiles(0).Height - 20), tiles.Last().Top)

@@ -6,7 +6,7 @@ Imports Twitterbrite
 ''' </summary>
 Public Class TileTests
     Inherits WorkDir
-    Private ReadOnly host As New Form With {.IsMdiContainer = True}
+    Private ReadOnly main As mainfrm = main_window("alice")
     Private ReadOnly listener As New Net.HttpListener
 
     ''' <summary>Serves a 10×20 picture on this machine as bob's profile image.</summary>
@@ -35,7 +35,7 @@ Public Class TileTests
     End Sub
 
     Private Function public_tiles() As List(Of tweet)
-        Return tiles_of(New Tweet_Panel(sample_user("alice"), Tweet_Panel.PT_TWITTER_PUBLIC), host)
+        Return view(main, main.Button7)
     End Function
 
     <Fact>
@@ -55,11 +55,11 @@ Public Class TileTests
     <Fact>
     Public Sub Reply_button_sends_a_reply_to_that_status()
         click(public_tiles()(1).Button1)
-        Dim fm As replyboxfrm = opened(Of replyboxfrm)(host)
+        Dim fm As replyboxfrm = opened(Of replyboxfrm)(main)
         Assert.Equal("@bob ", fm.TextBox1.Text)
         fm.TextBox1.Text = " "
         click(fm.Button1)
-        Assert.Equal("Status is missing.", opened(Of Twittererrormessages)(host).Label1.Text)
+        Assert.Equal("Status is missing.", opened(Of Twittererrormessages)(main).Label1.Text)
         fm.TextBox1.Text = "@bob see you there"
         click(fm.Button1)
         Dim posted As XElement = XDocument.Load("twitter.xml").Root.Elements("status").Last()
@@ -70,7 +70,7 @@ Public Class TileTests
     <Fact>
     Public Sub Retweet_button_retweets_that_status()
         click(public_tiles()(1).Button3)
-        Dim fm As retweetboxfrm = opened(Of retweetboxfrm)(host)
+        Dim fm As retweetboxfrm = opened(Of retweetboxfrm)(main)
         Assert.Equal("@alice the map is at http://example.com/map #maps", fm.Label1.Text)
         click(fm.Button1)
         Dim top As tweet = public_tiles()(0)
@@ -80,7 +80,7 @@ Public Class TileTests
     <Fact>
     Public Sub Map_button_shows_the_coordinates_and_a_map_link()
         click(public_tiles()(0).Button2)
-        Dim fm As geolocationfrm = opened(Of geolocationfrm)(host)
+        Dim fm As geolocationfrm = opened(Of geolocationfrm)(main)
         Assert.Equal("Latitude: 51.8985   Longitude: -8.4756", fm.Label1.Text)
         Assert.Equal("https://www.openstreetmap.org/?mlat=51.8985&mlon=-8.4756", fm.LinkLabel1.Links.Cast(Of LinkLabel.Link).Last().LinkData)
     End Sub
@@ -89,7 +89,7 @@ Public Class TileTests
     Public Sub Picture_click_shows_the_authors_info()
         serve_bobs_picture()
         click(public_tiles()(1).PictureBox1)
-        Dim fm As userinfofrm = opened(Of userinfofrm)(host)
+        Dim fm As userinfofrm = opened(Of userinfofrm)(main)
         listener.Close()
         Assert.Equal({"@bob", "Bob Baker", "Bristol", "Bakes bread, reads maps."}, {fm.Label1.Text, fm.Label2.Text, fm.Label3.Text, fm.Label4.Text})
         Assert.Equal(New Size(10, 20), fm.PictureBox1.Image.Size)

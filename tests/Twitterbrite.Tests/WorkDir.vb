@@ -26,23 +26,26 @@ Public MustInherit Class WorkDir
     End Sub
 End Class
 
-''' <summary>Helpers that join the program's windows as a user's clicks would.</summary>
+''' <summary>Helpers that drive the program's windows as a user's clicks would.</summary>
 Public Module Windows
-    Public Function sample_user(ByVal name As String) As Twitterbrite.user_class
-        sample_user = New Twitterbrite.user_class
-        sample_user.username = name
-        sample_user.OAuth_Token = name & "-token"
-        sample_user.OAuth_TokenSecret = name & "-secret"
+    ''' <summary>
+    ''' Shows the program's main window (the default instance, as My.Application opens it), adds a
+    ''' sample account by its form and chooses it.
+    ''' </summary>
+    Public Function main_window(ByVal name As String) As Twitterbrite.mainfrm
+        main_window = Twitterbrite.My.MyProject.Forms.mainfrm
+        main_window.Show()
+        main_window.TextBox1.Text = name
+        main_window.TextBox2.Text = name & "-token"
+        main_window.TextBox3.Text = name & "-secret"
+        click(main_window.Button1)
+        main_window.ListBox1.SelectedIndex = 0
     End Function
 
-    ''' <summary>Shows the panel in an MDI child of host, as the main window does.</summary>
-    Public Function tiles_of(ByVal panel As Twitterbrite.Tweet_Panel, ByVal host As Form) As List(Of Twitterbrite.tweet)
-        Dim child As New Form
-        panel.Dock = DockStyle.Fill
-        child.Controls.Add(panel)
-        child.MdiParent = host
-        host.Show()
-        child.Show()
+    ''' <summary>Clicks a view button of the main window and returns the tiles of the window it opens.</summary>
+    Public Function view(ByVal main As Twitterbrite.mainfrm, ByVal button As Button) As List(Of Twitterbrite.tweet)
+        click(button)
+        Dim panel As Twitterbrite.Tweet_Panel = main.MdiChildren.Last().Controls.OfType(Of Twitterbrite.Tweet_Panel)().Single()
         Return panel.Controls.OfType(Of Twitterbrite.tweet)().OrderBy(Function(t) t.Top).ToList()
     End Function
 
@@ -50,7 +53,7 @@ Public Module Windows
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
     End Sub
 
-    Public Function opened(Of T As Form)(ByVal host As Form) As T
-        Return host.MdiChildren.OfType(Of T)().Single()
+    Public Function opened(Of T As Form)(ByVal main As Form) As T
+        Return main.MdiChildren.OfType(Of T)().Single()
     End Function
 End Module
