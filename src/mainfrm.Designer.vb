@@ -40,6 +40,7 @@ Partial Class mainfrm
         Me.Button7 = New System.Windows.Forms.Button()
         Me.TextBox4 = New System.Windows.Forms.TextBox()
         Me.Button8 = New System.Windows.Forms.Button()
+        Me.Button9 = New System.Windows.Forms.Button()
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -62,6 +63,7 @@ Partial Class mainfrm
         Me.Panel1.Controls.Add(Me.Button7)
         Me.Panel1.Controls.Add(Me.TextBox4)
         Me.Panel1.Controls.Add(Me.Button8)
+        Me.Panel1.Controls.Add(Me.Button9)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Left
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(200, 600)
@@ -206,6 +208,15 @@ Partial Class mainfrm
         Me.Button8.Text = "Search"
         Me.Button8.UseVisualStyleBackColor = True
         '
+        'Button9
+        '
+        Me.Button9.Location = New System.Drawing.Point(8, 528)
+        Me.Button9.Name = "Button9"
+        Me.Button9.Size = New System.Drawing.Size(184, 23)
+        Me.Button9.TabIndex = 17
+        Me.Button9.Text = "RSS feeds"
+        Me.Button9.UseVisualStyleBackColor = True
+        '
         'mainfrm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -238,5 +249,6 @@ Partial Class mainfrm
     Friend WithEvents Button7 As System.Windows.Forms.Button
     Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
     Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Button9 As System.Windows.Forms.Button
 
 End Class

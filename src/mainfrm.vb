@@ -89,4 +89,12 @@ Public Class mainfrm
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         open_panel("Search: " & TextBox4.Text, Tweet_Panel.PT_TWITTER_SEARCH)
     End Sub
+
+    'RSS feeds click
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+        If chosen_user() Is Nothing Then Exit Sub
+        Dim fm As New rssfrm(chosen_user())
+        fm.MdiParent = Me
+        fm.Show()
+    End Sub
 End Class
