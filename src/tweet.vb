@@ -68,7 +68,7 @@ Public Class tweet
             End If
         End If
     End Sub
-    Private Function LoadWebImageToPictureBox(ByVal pb As PictureBox, _
+    Friend Shared Function LoadWebImageToPictureBox(ByVal pb As PictureBox, _
                            ByVal ImageURL As String) As Boolean
         Dim strImageURL As String = Trim(ImageURL)
         Try

@@ -16,11 +16,7 @@ Public Class userinfofrm
         Label3.Text = user.Location
         Label4.Text = user.Description
         ' The picture is downloaded as the tweet tile does it, and stays blank when that fails.
-        Try
-            Dim _WebClient As New System.Net.WebClient
-            PictureBox1.Image = Image.FromStream(New System.IO.MemoryStream(_WebClient.DownloadData(user.ProfileImageUrl)))
-        Catch ex As Exception
-        End Try
+        tweet.LoadWebImageToPictureBox(PictureBox1, user.ProfileImageUrl)
     End Sub
 
 End Class
