@@ -9,7 +9,7 @@ Imports System.IO
 Public MustInherit Class WorkDir
     Implements IDisposable
     Private ReadOnly old_dir As String = Environment.CurrentDirectory
-    Protected ReadOnly dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
 
     Protected Sub New()
         Directory.CreateDirectory(dir)
