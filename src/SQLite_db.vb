@@ -74,13 +74,14 @@ Public Class SQLite_db
         Dim command As SQLiteCommand
         Dim temp_reader As SQLiteDataReader
         Dim username As String
-        ' A single space is returned when the users table has no rows.
+        ' A single space is returned when the UID is not cached.
         username = " "
 
         m_dbConnection.ConnectionString = "Data Source=data.db;Version=3;"
         m_dbConnection.Open()
         command = m_dbConnection.CreateCommand
-        command.CommandText = "SELECT uid, name, oauth_Token, oauth_TokenSecret FROM users"
+        command.CommandText = "SELECT uid, screen_name FROM screennames WHERE uid = @uid"
+        command.Parameters.AddWithValue("@uid", If(UID, ""))
         temp_reader = command.ExecuteReader()
         While temp_reader.Read()
             username = temp_reader.Item(1)

@@ -45,7 +45,10 @@ Public Class DatabaseTests
         Assert.Equal(" ", db.find_screenname("1"))
         db.Add_screenname("1", "alice")
         Assert.ThrowsAny(Of Exception)(Sub() db.Add_screenname("1", "alice"))
+        db.Add_screenname("2", "bob")
         db.Add_user(account("carol"))
-        Assert.Equal("carol", db.find_screenname("1"))
+        Assert.Equal("alice", db.find_screenname("1"))
+        Assert.Equal("bob", db.find_screenname("2"))
+        Assert.Equal(" ", db.find_screenname("3"))
     End Sub
 End Class
