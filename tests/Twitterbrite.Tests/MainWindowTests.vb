@@ -32,8 +32,12 @@ Public Class MainWindowTests
     <Fact>
     Public Sub A_service_error_shows_its_message_inside_the_main_window()
         Dim main As mainfrm = main_window("mallory")
-        Assert.Empty(view(main, main.Button6))
-        Assert.Equal("Could not authenticate you.", opened(Of Twittererrormessages)(main).Label1.Text)
+        main.TextBox4.Text = "bread"
+        For Each button As Button In {main.Button3, main.Button4, main.Button5, main.Button6, main.Button7, main.Button8}
+            Assert.Empty(view(main, button))
+            Assert.Equal("Could not authenticate you.", opened(Of Twittererrormessages)(main).Label1.Text)
+            opened(Of Twittererrormessages)(main).Dispose()
+        Next
     End Sub
 
     <Fact>
