@@ -59,12 +59,16 @@ Public Class tweet
             If img_url Is Nothing = False Then
                 If LoadWebImageToPictureBox(PictureBox1, img_url) Then
                     ' img_resize reads PictureBox1.Image, so it must run after a successful load.
+                    Dim downloaded As Image = PictureBox1.Image
                     PictureBox1.Image = img_resize(75, 75, PictureBox1)
+                    downloaded.Dispose()
                 End If
             End If
         Else
             If LoadWebImageToPictureBox(PictureBox1, tweet_from.ProfileImageUrl) Then
+                Dim downloaded As Image = PictureBox1.Image
                 PictureBox1.Image = img_resize(75, 75, PictureBox1)
+                downloaded.Dispose()
             End If
         End If
     End Sub
@@ -97,6 +101,7 @@ Public Class tweet
         g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         g.DrawImage(imgToResize, New Rectangle(0, 0, width, height), New Rectangle(0, 0, imgToResize.Width, imgToResize.Height), GraphicsUnit.Pixel)
         g.Dispose()
+        imgToResize.Dispose()
         Return newImage
     End Function
     'link click
