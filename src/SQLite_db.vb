@@ -64,9 +64,12 @@ Public Class SQLite_db
         command.CommandText = "INSERT INTO screennames (UID, screen_name) VALUES (@uid, @name);"
         command.Parameters.AddWithValue("@uid", If(UID, ""))
         command.Parameters.AddWithValue("@name", If(name, ""))
-        command.ExecuteNonQuery()
-        command.Dispose()
-        m_dbConnection.Close()
+        Try
+            command.ExecuteNonQuery()
+        Finally
+            command.Dispose()
+            m_dbConnection.Close()
+        End Try
     End Sub
 
     Public Function find_screenname(ByVal UID As String) As String
@@ -86,6 +89,7 @@ Public Class SQLite_db
         While temp_reader.Read()
             username = temp_reader.Item(1)
         End While
+        temp_reader.Close()
         command.Dispose()
         m_dbConnection.Close()
         Return username
@@ -162,6 +166,7 @@ Public Class SQLite_db
             user_to_add.OAuth_TokenSecret = CStr(temp_reader.Item(3))
             List_users.Add(user_to_add)
         End While
+        temp_reader.Close()
 
         command.Dispose()
         m_dbConnection.Close()
@@ -238,6 +243,7 @@ Public Class SQLite_db
             item_to_add.Last_msg = CStr(temp_reader.Item(2))
             list_rss.Add(item_to_add)
         End While
+        temp_reader.Close()
 
         command.Dispose()
         m_dbConnection.Close()
