@@ -93,13 +93,11 @@ Public Class tweet
     ''' </summary>
     Private Function img_resize(ByVal new_height As Integer, ByVal new_width As Integer, ByRef image As PictureBox) As Image
         Dim imgToResize As Bitmap = New Bitmap(image.Image)
-        Dim height As Integer = Val(new_height)
-        Dim width As Integer = Val(new_width)
-        Dim newImage As New Bitmap(width, height)
+        Dim newImage As New Bitmap(new_width, new_height)
         Dim g As Graphics = Graphics.FromImage(newImage)
 
         g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-        g.DrawImage(imgToResize, New Rectangle(0, 0, width, height), New Rectangle(0, 0, imgToResize.Width, imgToResize.Height), GraphicsUnit.Pixel)
+        g.DrawImage(imgToResize, New Rectangle(0, 0, new_width, new_height), New Rectangle(0, 0, imgToResize.Width, imgToResize.Height), GraphicsUnit.Pixel)
         g.Dispose()
         imgToResize.Dispose()
         Return newImage
