@@ -80,8 +80,8 @@ Public Class tweet
                 strImageURL = "http://" + strImageURL
             End If
             Dim _WebClient As New System.Net.WebClient
-            Dim _RecivedData As New System.IO.MemoryStream(_WebClient.DownloadData(strImageURL))
-            pb.Image = Image.FromStream(_RecivedData)
+            Dim _ReceivedData As New System.IO.MemoryStream(_WebClient.DownloadData(strImageURL))
+            pb.Image = Image.FromStream(_ReceivedData)
             Return True
         Catch ex As Exception
             Return False
@@ -133,7 +133,7 @@ Public Class tweet
     ''' <summary>
     ''' This runs on Load and on every Resize, so these positions override the designer layout.
     ''' </summary>
-    Private Sub fix_siz_error()
+    Private Sub fix_layout()
         'fix bug of form
         Label2.Left = 0
         Label2.Top = 0
@@ -182,7 +182,7 @@ Public Class tweet
     End Sub
 
     Private Sub tweet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        fix_siz_error()
+        fix_layout()
     End Sub
     'map open
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -196,7 +196,7 @@ Public Class tweet
     End Sub
     'resize event 
     Private Sub tweet_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
-        fix_siz_error()
+        fix_layout()
     End Sub
     'retweet event
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
