@@ -22,7 +22,7 @@ Public Class SQLite_db
     ''' </summary>
     Public Sub New()
         Dim fi As New IO.FileInfo(filename)
-        If fi.Exists = True Then
+        If fi.Exists Then
             first_time = False
         Else
             first_time = True

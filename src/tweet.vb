@@ -55,8 +55,8 @@ Public Class tweet
 
         ' The author's profile image is preferred, and img_url is used only when there is no user
         ' object. If the download fails, the previous picture stays.
-        If tweet_from Is Nothing = True Then
-            If img_url Is Nothing = False Then
+        If tweet_from Is Nothing Then
+            If img_url IsNot Nothing Then
                 If LoadWebImageToPictureBox(PictureBox1, img_url) Then
                     ' img_resize reads PictureBox1.Image, so it must run after a successful load.
                     Dim downloaded As Image = PictureBox1.Image
@@ -209,7 +209,7 @@ Public Class tweet
     'user click to get the user info
     Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
         ' Without a user object there is nothing to show in the profile window.
-        If tweet_from Is Nothing = True Then Exit Sub
+        If tweet_from Is Nothing Then Exit Sub
         Dim fm As New userinfofrm(tweet_from, OAuthToken, OAuthTokenSecret)
         fm.MdiParent = ParentForm.ParentForm
         fm.Show()
