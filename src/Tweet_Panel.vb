@@ -137,7 +137,7 @@ Public Class Tweet_Panel
             our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
-            Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
+            Dim report_bug As New Report_to_server(ex.StackTrace)
             report_bug.Show()
         End Try
     End Sub
@@ -182,7 +182,7 @@ Public Class Tweet_Panel
             our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
-            Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
+            Dim report_bug As New Report_to_server(ex.StackTrace)
             report_bug.Show()
         End Try
     End Sub
@@ -227,7 +227,7 @@ Public Class Tweet_Panel
             our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
-            Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
+            Dim report_bug As New Report_to_server(ex.StackTrace)
             report_bug.Show()
         End Try
     End Sub
@@ -275,7 +275,7 @@ Public Class Tweet_Panel
             our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
-            Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
+            Dim report_bug As New Report_to_server(ex.StackTrace)
             report_bug.Show()
         End Try
     End Sub
@@ -321,7 +321,7 @@ Public Class Tweet_Panel
             our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
-            Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
+            Dim report_bug As New Report_to_server(ex.StackTrace)
             report_bug.Show()
         End Try
     End Sub
@@ -370,7 +370,7 @@ Public Class Tweet_Panel
             our_message.MdiParent = mainfrm
             our_message.Show()
         Catch ex As Exception
-            Dim report_bug As New Report_to_server(ex.StackTrace.ToString)
+            Dim report_bug As New Report_to_server(ex.StackTrace)
             report_bug.Show()
         End Try
     End Sub
