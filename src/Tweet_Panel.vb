@@ -131,7 +131,7 @@ Public Class Tweet_Panel
 
             ' This is reached only if every item converted, so a failure partway through the loop
             ' displays nothing.
-            size_matters()
+            stack_tweets()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
             our_message.MdiParent = mainfrm
@@ -176,7 +176,7 @@ Public Class Tweet_Panel
                 tweet_ctr.Add(td)
             Next
 
-            size_matters()
+            stack_tweets()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
             our_message.MdiParent = mainfrm
@@ -221,7 +221,7 @@ Public Class Tweet_Panel
                 tweet_ctr.Add(td)
             Next
 
-            size_matters()
+            stack_tweets()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
             our_message.MdiParent = mainfrm
@@ -269,7 +269,7 @@ Public Class Tweet_Panel
                 tweet_ctr.Add(td)
             Next
 
-            size_matters()
+            stack_tweets()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
             our_message.MdiParent = mainfrm
@@ -315,7 +315,7 @@ Public Class Tweet_Panel
                 tweet_ctr.Add(td)
             Next
 
-            size_matters()
+            stack_tweets()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
             our_message.MdiParent = mainfrm
@@ -364,7 +364,7 @@ Public Class Tweet_Panel
                 tweet_ctr.Add(td)
             Next
 
-            size_matters()
+            stack_tweets()
         Catch TAEx As TwitterAPIException
             Dim our_message As New Twittererrormessages(TAEx.OriginalException.Message)
             our_message.MdiParent = mainfrm
@@ -375,7 +375,7 @@ Public Class Tweet_Panel
         End Try
     End Sub
 
-    Private Sub size_matters()
+    Private Sub stack_tweets()
         Me.AutoScroll = True
 
         'loop through array readding tweets
