@@ -118,9 +118,9 @@ Public Class SQLite_db
 
     ''' <summary>
     ''' The argument is matched against rss.id, the feed row key that list_rss puts into
-    ''' RSS_Item.UID. It is not a user id.
+    ''' RSS_Item.id.
     ''' </summary>
-    Public Sub Remove_RSS(ByVal UID As Integer)
+    Public Sub Remove_RSS(ByVal id As Integer)
         Dim m_dbConnection As New SQLiteConnection
         Try
             m_dbConnection.ConnectionString = "Data Source=data.db;Version=3;"
@@ -134,7 +134,7 @@ Public Class SQLite_db
         Dim command As SQLiteCommand
         command = m_dbConnection.CreateCommand
         command.CommandText = "DELETE FROM rss WHERE id=@id"
-        command.Parameters.AddWithValue("@id", UID)
+        command.Parameters.AddWithValue("@id", id)
         command.ExecuteNonQuery()
         command.Dispose()
         m_dbConnection.Close()
@@ -208,7 +208,7 @@ Public Class SQLite_db
         ' A Nothing Last_msg is saved as an empty string, which puts the feed back to "nothing
         ' posted".
         command.Parameters.AddWithValue("@last", If(rss.Last_msg, ""))
-        command.Parameters.AddWithValue("@id", rss.UID)
+        command.Parameters.AddWithValue("@id", rss.id)
         command.ExecuteNonQuery()
         command.Dispose()
         m_dbConnection.Close()
@@ -235,7 +235,7 @@ Public Class SQLite_db
         list_rss.Clear()
         While temp_reader.Read()
             Dim item_to_add As New RSS_Item
-            item_to_add.UID = CInt(temp_reader.Item(0))
+            item_to_add.id = CInt(temp_reader.Item(0))
             ' owner comes from the argument rather than the row. The WHERE clause makes the two
             ' equal.
             item_to_add.owner = user_ID
@@ -289,10 +289,10 @@ Public Class user_class
 End Class
 
 ''' <summary>
-''' UID holds rss.id and owner the users.uid of the feed's account; only list_rss fills them.
+''' id holds rss.id and owner the users.uid of the feed's account; only list_rss fills them.
 ''' </summary>
 Public Class RSS_Item
-    Public UID As Integer
+    Public id As Integer
     Public owner As Integer
     Public URL As String
     Public Last_msg As String

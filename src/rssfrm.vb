@@ -41,7 +41,7 @@ Public Class rssfrm
     'remove feed click
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If ListBox1.SelectedIndex < 0 Then Exit Sub
-        Database.Remove_RSS(feeds(ListBox1.SelectedIndex).UID)
+        Database.Remove_RSS(feeds(ListBox1.SelectedIndex).id)
         list_feeds()
     End Sub
 

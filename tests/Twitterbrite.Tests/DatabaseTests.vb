@@ -34,7 +34,7 @@ Public Class DatabaseTests
         Assert.All(feeds, Sub(f) Assert.Equal("", f.Last_msg))
         feeds(0).Last_msg = "News http://a.example/1"
         db.update_rss(feeds(0))
-        db.Remove_RSS(feeds(1).UID)
+        db.Remove_RSS(feeds(1).id)
         Assert.Equal("News http://a.example/1", db.list_rss(1).Single().Last_msg)
         Assert.Equal(2, db.list_rss(2).Single().owner)
     End Sub
