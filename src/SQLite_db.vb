@@ -161,7 +161,7 @@ Public Class SQLite_db
         While temp_reader.Read()
             Dim user_to_add As New user_class
             user_to_add.UID = CInt(temp_reader.Item(0))
-            user_to_add.username = (temp_reader.Item(1))
+            user_to_add.username = temp_reader.Item(1)
             user_to_add.OAuth_Token = CStr(temp_reader.Item(2))
             user_to_add.OAuth_TokenSecret = CStr(temp_reader.Item(3))
             List_users.Add(user_to_add)
@@ -239,7 +239,7 @@ Public Class SQLite_db
             ' owner comes from the argument rather than the row. The WHERE clause makes the two
             ' equal.
             item_to_add.owner = user_ID
-            item_to_add.URL = (temp_reader.Item(1))
+            item_to_add.URL = temp_reader.Item(1)
             item_to_add.Last_msg = CStr(temp_reader.Item(2))
             list_rss.Add(item_to_add)
         End While
