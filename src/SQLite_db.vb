@@ -1,10 +1,6 @@
 Imports System.Net
 Imports System.IO
-Imports System.Security.AccessControl
 Imports System.Data.SQLite
-Imports System.Data.SQLite.SQLiteConnection
-Imports System.Data.SQLite.SQLiteCommand
-Imports System.Data.SQLite.SQLiteDataReader
 
 ''' <summary>
 ''' Each method opens its own connection to data.db and closes it before returning. No connection is
